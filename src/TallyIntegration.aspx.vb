@@ -13,6 +13,7 @@ Imports System.Web.Script.Serialization
 
 Partial Class FAInterface_TallyIntegration
     Inherits System.Web.UI.Page
+    Implements System.Web.SessionState.IRequiresSessionState
 
     Private _genFn As New GenFunction
     Private decimalCount As Decimal   ' to store no of decimal points taken in hospital
