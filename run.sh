@@ -88,7 +88,10 @@ case "${1:-start}" in
         echo "Open $SITE/FAInterface/TallyIntegration.aspx (sign in with HoCode CH01 and any UserCode)" ;;
     test)
         install; build; database; services
-        dotnet test tests/Tests.vbproj ;;
+        status=0
+        dotnet test tests/Tests.vbproj || status=$?
+        stop
+        exit $status ;;
     stop)
         stop ;;
 esac
