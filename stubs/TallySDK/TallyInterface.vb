@@ -115,8 +115,8 @@ Namespace Cylaza.Mediware.TallySDK
             Dim web = CType(WebRequest.Create(WebServiceUrl), HttpWebRequest)
             web.Timeout = 10000
             web.Headers("AuthenticationID") = AuthenticationID
+            Log("Request", If(request Is Nothing, "GET " & WebServiceUrl, request.ToString()))
             If request IsNot Nothing Then
-                Log("Request", request.ToString())
                 Dim body = Encoding.UTF8.GetBytes(request.ToString())
                 web.Method = "POST"
                 web.ContentType = "text/xml; charset=utf-8"
