@@ -40,6 +40,12 @@ Public Class Browser
         Send(request)
     End Sub
 
+    ' Chooses the post type, then Show Data.
+    Public Sub ShowData(type As String)
+        PostBack("ddlXMLFileType", "ddlXMLFileType=" & type)
+        PostBack("btnSearch")
+    End Sub
+
     ' The value of an input, disabled ones too.
     Public Function Value(id As String) As String
         Return WebUtility.HtmlDecode(Regex.Match(Html, "<input[^>]*id=""" & id & """[^>]*value=""([^""]*)""").Groups(1).Value)

@@ -60,21 +60,18 @@ Public Class ScreenTests
     <Fact>
     Public Sub ShowDataLoadsTheDaysLinesAndTotals()
         Dim screen = Browser.SignedIn()
-        screen.PostBack("ddlXMLFileType", "ddlXMLFileType=OPCash")
-        screen.PostBack("btnSearch")
+        screen.ShowData("OPCash")
         Assert.Equal(3, {"R1001", "R1002", "R1003"}.Count(Function(v) screen.Html.Contains(v & "</div>")))
         Assert.Matches("id=""lblDebit""[^>]*>4000.00</label>", screen.Html)
         Assert.Matches("id=""lblCredit""[^>]*>4000.00</label>", screen.Html)
         Assert.DoesNotContain("are not equal", screen.Html)
 
-        screen.PostBack("ddlXMLFileType", "ddlXMLFileType=OPCredit")
-        screen.PostBack("btnSearch")
+        screen.ShowData("OPCredit")
         Assert.Contains("Total Debit amount 1000.00 and  total credit amount 900.00 are not equal", screen.Html)
         screen.PostBack("btnSearch", "txttallyTodate=" & Day(-3))
         Assert.Contains("TallyPost FromDate and TallyPost ToDate must be same", screen.Html)
 
-        screen.PostBack("ddlXMLFileType", "ddlXMLFileType=IPCash")
-        screen.PostBack("btnSearch")
+        screen.ShowData("IPCash")
         Assert.Matches("id=""txtError""[^>]*>Account mapping not done for A999</textarea>", screen.Html)
     End Sub
 
@@ -82,8 +79,7 @@ Public Class ScreenTests
     Public Sub TallyPostingSendsTheVouchersAndRecordsTheDay()
         Dim sent = TallyVouchers().Length
         Dim screen = Browser.SignedIn()
-        screen.PostBack("ddlXMLFileType", "ddlXMLFileType=OPCash")
-        screen.PostBack("btnSearch")
+        screen.ShowData("OPCash")
         screen.PostBack("btnPosting")
         Assert.Contains("Accounts posted successfully", screen.Html)
         Assert.Equal(Date.Today.AddDays(-4), PostTypeDate("pod_acctransferdt", "OPCash"))
@@ -92,13 +88,11 @@ Public Class ScreenTests
         Assert.Equal("123456", received(1).Descendants("INSTRUMENTNUMBER").Single().Value)
         Assert.Equal("Agst Ref", received(2).Descendants("BILLTYPE").Single().Value)
 
-        screen.PostBack("ddlXMLFileType", "ddlXMLFileType=IPCredit")
-        screen.PostBack("btnSearch")
+        screen.ShowData("IPCredit")
         screen.PostBack("btnPosting")
         Assert.Matches("id=""txtError""[^>]*>Pharmacy Sales ledger is not in  Tally. </textarea>", screen.Html)
 
-        screen.PostBack("ddlXMLFileType", "ddlXMLFileType=OPCredit")
-        screen.PostBack("btnSearch")
+        screen.ShowData("OPCredit")
         screen.PostBack("btnPosting")
         Assert.Contains("ShowError('Warning','Voucher C2001 totals do not match, difference -100.00');", screen.Html)
         Assert.Equal(Date.Today.AddDays(-5), PostTypeDate("pod_acctransferdt", "OPCredit"))
@@ -108,8 +102,7 @@ Public Class ScreenTests
     Public Sub GenerateXmlDownloadsTheVouchers()
         Dim sent = TallyVouchers()
         Dim screen = Browser.SignedIn()
-        screen.PostBack("ddlXMLFileType", "ddlXMLFileType=OPCash")
-        screen.PostBack("btnSearch")
+        screen.ShowData("OPCash")
         screen.PostBack("btnXML")
         Assert.Equal("Voucher.xml", screen.Response.Content.Headers.ContentDisposition.FileName)
         Assert.Equal(3, XElement.Parse(screen.Html).Descendants("VOUCHER").Count())
