@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Net
 Imports System.Net.Http
 Imports System.Text.RegularExpressions
-Imports Npgsql
+Imports Cylaza.Mediware.CAS.Core
 Imports Xunit
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -95,26 +95,7 @@ Public MustInherit Class SampleData
     End Function
 
     Public Shared Function Scalar(sql As String, ParamArray values() As Object) As Object
-        Using command = NewCommand(sql, values)
-            Return command.ExecuteScalar()
-        End Using
-    End Function
-
-    Public Shared Sub Execute(sql As String, ParamArray values() As Object)
-        Using command = NewCommand(sql, values)
-            command.ExecuteNonQuery()
-        End Using
-    End Sub
-
-    Private Shared Function NewCommand(sql As String, values() As Object) As NpgsqlCommand
-        Dim connection As New NpgsqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("HospitalDB").ConnectionString)
-        connection.Open()
-        Dim command As New NpgsqlCommand(sql, connection)
-        For i = 0 To values.Length - 1
-            command.Parameters.AddWithValue("p" & i, values(i))
-        Next
-        AddHandler command.Disposed, Sub() connection.Dispose()
-        Return command
+        Return Query(sql, values).Rows(0)(0)
     End Function
 
     Private Shared Function FindRoot(folder As String) As String

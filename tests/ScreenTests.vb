@@ -1,3 +1,4 @@
+Imports Cylaza.Mediware.CAS.Core
 Imports System.Xml.Linq
 Imports Xunit
 
