@@ -15,7 +15,8 @@ select flag, 'CH01', name, current_date - 3, current_date - 5
 insert into account_mapping
 select 1, code, ledger
   from (values ('A100', 'Cash'), ('A101', 'State Bank'), ('A200', 'OP Revenue'), ('A201', 'IP Revenue'),
-               ('A300', 'Patient Receivables'), ('A900', 'Pharmacy Sales')) t (code, ledger);
+               ('A300', 'Patient Receivables'), ('A400', 'Stores Inventory'), ('A500', 'Medi Suppliers'),
+               ('A900', 'Pharmacy Sales')) t (code, ledger);
 
 -- OPCash: balanced receipts four days ago (FA-posted), one by cheque and one against a bill;
 -- receipts two days ago and yesterday wait for FA posting.
@@ -41,6 +42,11 @@ values ('CH01', 'OPCredit', 'OPR2001', current_date - 4, 'C2001', 'Receipt', 'OP
        ('CH01', 'IPCash', 'IPC3001', current_date - 4, 'I3001', 'Receipt', 'IP cash bill', 'A999', 0, 700, 'RCPT', 'Y'),
        ('CH01', 'IPCredit', 'IPR4001', current_date - 4, 'I4001', 'Journal', 'IP credit bill', 'A300', 600, 0, 'RCPT', 'Y'),
        ('CH01', 'IPCredit', 'IPR4001', current_date - 4, 'I4001', 'Journal', 'IP credit bill', 'A900', 0, 600, 'RCPT', 'Y');
+
+-- StorePurchase: a purchase four days ago whose supplier line opens the bill's reference.
+insert into fa_entry (ho_code, poc_flag, uniqueid, bildate, vouchno, refno, typ, narration, account_code, debit, credit, tic_transtype, fa_posted)
+values ('CH01', 'StorePurchase', 'SP5001', current_date - 4, 'P5001', null, 'Purchase', 'Purchase bill PB55', 'A400', 2500, 0, 'PURCH', 'Y'),
+       ('CH01', 'StorePurchase', 'SP5001', current_date - 4, 'P5001', 'PB55', 'Purchase', 'Purchase bill PB55', 'A500', 0, 2500, 'PURS', 'Y');
 
 -- OPCollection: a monitoring row two days ago stops its FA posting.
 insert into monitoring values ('CH01', 'OPCollection', current_date - 2, 'Billing', 'Bill total differs from collection', 1200, 1100);

@@ -94,9 +94,15 @@ Partial Class FAInterface_TallyIntegration
             _genFn.ConvertToDate(FromDate, datefromd, "dd/MM/yyyy")
             _genFn.ConvertToDate(ToDate, datetod, "dd/MM/yyyy")
 
-            ' The From date must be yesterday or earlier.
+            ' The From and To dates must be yesterday or earlier.
             If datefromd > Date.Now.Date.AddDays(-1) Then
                 Dim str As String = "processfrom date cannot be greater than  previous date. "
+                _genFn.RunScript(Me, "ShowError('Warning','" & str & "');", True)
+                Exit Sub
+            End If
+
+            If datetod > Date.Now.Date.AddDays(-1) Then
+                Dim str As String = "processto date cannot be greater than  previous date. "
                 _genFn.RunScript(Me, "ShowError('Warning','" & str & "');", True)
                 Exit Sub
             End If
@@ -126,10 +132,9 @@ Partial Class FAInterface_TallyIntegration
                 strstatus = _FAInterfaceBLL.GetProcedureFAPosting(Tallytype, Session("HoCode").ToString, FromDate, Session("UserCode").ToString, "Y")
 
                 If strstatus <> "True" Then
-                    ' The text before the first line feed is kept and the ORA-20500: prefix is
-                    ' removed. A status with no line feed makes Substring throw, which lands in
-                    ' the Catch below with the generic error.
-                    Dim str As String = strstatus.Substring(0, (strstatus.IndexOf(vbLf)))
+                    ' The text before the first line feed, if any, is kept and the ORA-20500:
+                    ' prefix is removed.
+                    Dim str As String = Split(strstatus, vbLf)(0)
                     str = Replace(str, "ORA-20500:", "").Trim
                     txtError.Visible = True
                     txtError.InnerText = str
@@ -181,8 +186,10 @@ Partial Class FAInterface_TallyIntegration
         _TallyMgr.Debug = True
         _TallyMgr.LogPath = Server.MapPath(".") & "\Logs\"
 
-        ' With no company row, the URL and company name keep whatever defaults TallyInterface has.
+        ' The company selected in the list gives the URL and company name. With no company row,
+        ' they keep whatever defaults TallyInterface has.
         If dtTallyCompany.Rows.Count > 0 Then
+            dtTallyCompany = dtTallyCompany.Select("[TC_ID] = " & Val(cmbTallyCompany.SelectedValue)).CopyToDataTable()
             _TallyMgr.WebServiceUrl = dtTallyCompany.Rows(0)("TCC_WEBSERVICEURL").ToString().Trim()
             _TallyMgr.CompanyName = dtTallyCompany.Rows(0)("TCC_COMPANYNAME").ToString().Trim()
         End If
@@ -224,16 +231,20 @@ Partial Class FAInterface_TallyIntegration
 
         ' This is the snapshot FillRepeater stored during Search. Posting and the XML download
         ' build from it, not from fresh database data, so Search must have run in an earlier
-        ' request on this page.
+        ' request on this page, for the selected post type and since the last post.
         Dim dt As DataTable = CType(Me.ViewState("_LedgerDetails"), DataTable)
+        If dt Is Nothing Then
+            msg = "Please click Show Data first. "
+            _genFn.RunScript(Me, "ShowError('Warning','" & msg & "');", True)
+            Exit Sub
+        End If
         Dim dv As New DataView(dt)
-        ' One voucher is made per distinct combination of these five columns, but its lines are
-        ' then picked by UNIQUEID alone. Rows that share a UNIQUEID but differ in date, number,
-        ' REFNO or TYP therefore give several vouchers, and each carries every line of that
-        ' UNIQUEID.
+        ' One voucher is made per UNIQUEID, from the first distinct combination of these five
+        ' columns, and it carries every line of that UNIQUEID.
         Dim dt2 As DataTable = dv.ToTable(True, "UNIQUEID", "BILDATE", "VOUCHNO", "REFNO", "TYP")
 
         For Each dr As DataRow In dt2.Rows
+            If dt2.Select("[UNIQUEID]='" & dr("UNIQUEID") & "'")(0) IsNot dr Then Continue For
             Dim vch As New Cylaza.Mediware.TallySDK.Voucher()
             Dim Credit As Decimal = 0
             Dim Debit As Decimal = 0
@@ -332,8 +343,7 @@ Partial Class FAInterface_TallyIntegration
 
                             ' These transaction types open a new bill reference, and the types
                             ' below settle against an existing one. Any other type gets no bill
-                            ' reference. Unlike the XML download, PURS and PURSREF are handled
-                            ' here.
+                            ' reference.
                             If (datarow("TIC_TRANSTYPE") = "BILL" Or datarow("TIC_TRANSTYPE") = "OP" Or datarow("TIC_TRANSTYPE") = "IP" Or datarow("TIC_TRANSTYPE") = "OPCON" Or datarow("TIC_TRANSTYPE") = "PURS") Then
                                 .BillReferenceList.Add(New Cylaza.Mediware.TallySDK.VoucherBillReference() With {
                                         .ReferenceType = Cylaza.Mediware.TallySDK.BillReferenceType.NewReference,
@@ -412,6 +422,7 @@ Partial Class FAInterface_TallyIntegration
             If obj = True Then
                 FillFromdateTodate()
                 Me.RptVoucerDetailsNew.DataSource = Nothing
+                Me.ViewState("_LedgerDetails") = Nothing
                 msg = "Accounts posted successfully"
                 _genFn.RunScript(Me, "ShowError('Warning','" & msg & "');", True)
             Else
@@ -436,6 +447,7 @@ Partial Class FAInterface_TallyIntegration
         RptVoucerDetailsNew.DataBind()
         RptVoucherDetails.DataSource = Nothing
         RptVoucherDetails.DataBind()
+        Me.ViewState("_LedgerDetails") = Nothing
         FillFromdateTodate()
     End Sub
 
@@ -460,6 +472,7 @@ Partial Class FAInterface_TallyIntegration
         _TallyMgr.LogPath = Server.MapPath(".") & "\Logs\"
 
         If dtTallyCompany.Rows.Count > 0 Then
+            dtTallyCompany = dtTallyCompany.Select("[TC_ID] = " & Val(cmbTallyCompany.SelectedValue)).CopyToDataTable()
             _TallyMgr.WebServiceUrl = dtTallyCompany.Rows(0)("TCC_WEBSERVICEURL").ToString().Trim()
             _TallyMgr.CompanyName = dtTallyCompany.Rows(0)("TCC_COMPANYNAME").ToString().Trim()
         End If
@@ -497,10 +510,16 @@ Partial Class FAInterface_TallyIntegration
         Dim strMDJournalNo As String = ""
 
         Dim dt As DataTable = CType(Me.ViewState("_LedgerDetails"), DataTable)
+        If dt Is Nothing Then
+            msg = "Please click Show Data first. "
+            _genFn.RunScript(Me, "ShowError('Warning','" & msg & "');", True)
+            Exit Sub
+        End If
         Dim dv As New DataView(dt)
         Dim dt2 As DataTable = dv.ToTable(True, "UNIQUEID", "BILDATE", "VOUCHNO", "REFNO", "TYP")
 
         For Each dr As DataRow In dt2.Rows
+            If dt2.Select("[UNIQUEID]='" & dr("UNIQUEID") & "'")(0) IsNot dr Then Continue For
             Dim vch As New Cylaza.Mediware.TallySDK.Voucher()
             Dim Credit As Decimal = 0
             Dim Debit As Decimal = 0
@@ -569,16 +588,14 @@ Partial Class FAInterface_TallyIntegration
                                                     })
                         End If
                         If Not IsDBNull(datarow("REFNO")) Then
-                            ' PURS and PURSREF are not in these lists, so the XML file carries no
-                            ' bill reference for them, unlike direct posting.
-                            If (datarow("TIC_TRANSTYPE") = "BILL" Or datarow("TIC_TRANSTYPE") = "OP" Or datarow("TIC_TRANSTYPE") = "IP" Or datarow("TIC_TRANSTYPE") = "OPCON") Then
+                            If (datarow("TIC_TRANSTYPE") = "BILL" Or datarow("TIC_TRANSTYPE") = "OP" Or datarow("TIC_TRANSTYPE") = "IP" Or datarow("TIC_TRANSTYPE") = "OPCON" Or datarow("TIC_TRANSTYPE") = "PURS") Then
                                 .BillReferenceList.Add(New Cylaza.Mediware.TallySDK.VoucherBillReference() With {
                                             .ReferenceType = Cylaza.Mediware.TallySDK.BillReferenceType.NewReference,
                                             .BillReference = If(IsDBNull(datarow("REFNO")), datarow("UNIQUEID"), datarow("REFNO")),
                                             .Amount = Convert.ToDouble(Debit)
                                         })
 
-                            ElseIf (datarow("TIC_TRANSTYPE") = "BILLREF" Or datarow("TIC_TRANSTYPE") = "OPREFREC") Then
+                            ElseIf (datarow("TIC_TRANSTYPE") = "BILLREF" Or datarow("TIC_TRANSTYPE") = "OPREFREC" Or datarow("TIC_TRANSTYPE") = "PURSREF") Then
                                 .BillReferenceList.Add(New Cylaza.Mediware.TallySDK.VoucherBillReference() With {
                                             .ReferenceType = Cylaza.Mediware.TallySDK.BillReferenceType.AgainstReference,
                                             .BillReference = If(IsDBNull(datarow("REFNO")), datarow("UNIQUEID"), datarow("REFNO")),
@@ -609,14 +626,14 @@ Partial Class FAInterface_TallyIntegration
 
                         If Not IsDBNull(datarow("REFNO")) Then
 
-                            If (datarow("TIC_TRANSTYPE") = "BILL" Or datarow("TIC_TRANSTYPE") = "OP" Or datarow("TIC_TRANSTYPE") = "IP" Or datarow("TIC_TRANSTYPE") = "OPCON") Then
+                            If (datarow("TIC_TRANSTYPE") = "BILL" Or datarow("TIC_TRANSTYPE") = "OP" Or datarow("TIC_TRANSTYPE") = "IP" Or datarow("TIC_TRANSTYPE") = "OPCON" Or datarow("TIC_TRANSTYPE") = "PURS") Then
                                 .BillReferenceList.Add(New Cylaza.Mediware.TallySDK.VoucherBillReference() With {
                                         .ReferenceType = Cylaza.Mediware.TallySDK.BillReferenceType.NewReference,
                                         .BillReference = If(IsDBNull(datarow("REFNO")), datarow("UNIQUEID"), datarow("REFNO")),
                                         .Amount = Convert.ToDouble(Credit)
                                     })
 
-                            ElseIf (datarow("TIC_TRANSTYPE") = "BILLREF" Or datarow("TIC_TRANSTYPE") = "OPREFREC") Then
+                            ElseIf (datarow("TIC_TRANSTYPE") = "BILLREF" Or datarow("TIC_TRANSTYPE") = "OPREFREC" Or datarow("TIC_TRANSTYPE") = "PURSREF") Then
                                 .BillReferenceList.Add(New Cylaza.Mediware.TallySDK.VoucherBillReference() With {
                                         .ReferenceType = Cylaza.Mediware.TallySDK.BillReferenceType.AgainstReference,
                                         .BillReference = If(IsDBNull(datarow("REFNO")), datarow("UNIQUEID"), datarow("REFNO")),
@@ -651,8 +668,7 @@ Partial Class FAInterface_TallyIntegration
 
             If dt.Rows.Count > 0 Then
                 ' CopyToDataTable throws on an empty row set, hence the row check. Connection
-                ' settings elsewhere come from row 0 of the unsorted table, not from this list's
-                ' selection.
+                ' settings elsewhere come from this list's selection.
                 dt = dt.Select("", "[TC_ID] desc").CopyToDataTable()
             End If
 
@@ -749,9 +765,8 @@ Partial Class FAInterface_TallyIntegration
                     strstatus = _FAInterfaceBLL.GetProcedureTallyIntegration(Tallytype, Session("HoCode").ToString, Tallyfromdate, Session("UserCode").ToString, cmbTallyCompany.SelectedItem.Text)
 
                     If strstatus <> "True" Then
-                        ' Same trimming as in btnProces. A status with no line feed throws here
-                        ' and is reported as "Failed to load data".
-                        Dim str As String = strstatus.Substring(0, (strstatus.IndexOf(vbLf)))
+                        ' Same trimming as in btnProces.
+                        Dim str As String = Split(strstatus, vbLf)(0)
                         str = Replace(str, "ORA-20500:", "").Trim
                         Me.txtError.Visible = True
                         Me.txtError.InnerText = str
@@ -851,8 +866,8 @@ Partial Class FAInterface_TallyIntegration
                     End If
                 Else
                     ' With no posting date recorded, the range defaults to the first of the
-                    ' current month through two days ago.
-                    Dim date1 As New DateTime(Now.Year, Now.Month, 1)
+                    ' month of two days ago through two days ago.
+                    Dim date1 As New DateTime(Now.AddDays(-2).Year, Now.AddDays(-2).Month, 1)
                     Dim str As String
                     str = date1.ToString("dd/MM/yyyy")
                     txtFrmDate.Value = (str)
@@ -906,6 +921,7 @@ Partial Class FAInterface_TallyIntegration
             _TallyMgr.LogPath = Server.MapPath(".") & "\Logs\"
 
             If dtTallyCompany.Rows.Count > 0 Then
+                dtTallyCompany = dtTallyCompany.Select("[TC_ID] = " & Val(cmbTallyCompany.SelectedValue)).CopyToDataTable()
                 _TallyMgr.WebServiceUrl = dtTallyCompany.Rows(0)("TCC_WEBSERVICEURL").ToString().Trim()
                 _TallyMgr.CompanyName = dtTallyCompany.Rows(0)("TCC_COMPANYNAME").ToString().Trim()
             End If

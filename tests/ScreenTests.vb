@@ -6,6 +6,8 @@ Imports Xunit
 Public Class ScreenTests
     Inherits SampleData
 
+    Private Const ShowDataFirst As String = "ShowError('Warning','Please click Show Data first. ');"
+
     Private Shared Function PostTypeDate(column As String, type As String) As Object
         Return Scalar("select " & column & " from post_type where poc_flag = @p0", type)
     End Function
@@ -44,7 +46,11 @@ Public Class ScreenTests
     Public Sub ProcessDataPostsDayByDayUntilAMonitoringRowStopsIt()
         Dim screen = Browser.SignedIn()
         screen.PostBack("ddlXMLFileType", "ddlXMLFileType=OPCash")
-        screen.PostBack("btnProces")
+        screen.PostBack("btnProces", "txtToDate=" & Day(0))
+        Assert.Contains("ShowError('Warning','processto date cannot be greater than  previous date. ');", screen.Html)
+        Assert.Equal(Date.Today.AddDays(-3), PostTypeDate("pod_date", "OPCash"))
+
+        screen.PostBack("btnProces", "txtToDate=" & Day(-1))
         Assert.Contains("ShowError('Warning','FA posting done successfully. ');", screen.Html)
         Assert.Equal(Date.Today.AddDays(-1), PostTypeDate("pod_date", "OPCash"))
         Assert.Equal(4L, Scalar("select count(*) from fa_entry where poc_flag = @p0 and bildate > current_date - 3 and fa_posted = 'Y' and fa_posted_by = @p1", "OPCash", "TESTER"))
@@ -78,6 +84,8 @@ Public Class ScreenTests
 
     <Fact>
     Public Sub TallyPostingSendsTheVouchersAndRecordsTheDay()
+        ' The company that the list selects is not the first one configured.
+        Execute("insert into tally_company values (0, 'CH01', 'Old Books', 'http://127.0.0.1:1')")
         Dim sent = TallyVouchers().Length
         Dim screen = Browser.SignedIn()
         screen.ShowData("OPCash")
@@ -88,6 +96,17 @@ Public Class ScreenTests
         Assert.Equal({"OPC1001", "OPC1002", "OPC1003"}, received.Select(Function(v) v.Attribute("REMOTEID").Value))
         Assert.Equal("123456", received(1).Descendants("INSTRUMENTNUMBER").Single().Value)
         Assert.Equal("Agst Ref", received(2).Descendants("BILLTYPE").Single().Value)
+        screen.PostBack("btnPosting")
+        Assert.Contains(ShowDataFirst, screen.Html)
+        Assert.Equal(Date.Today.AddDays(-4), PostTypeDate("pod_acctransferdt", "OPCash"))
+
+        ' Only the supplier's line of the purchase carries the bill reference.
+        sent = TallyVouchers().Length
+        screen.ShowData("StorePurchase")
+        screen.PostBack("btnPosting")
+        received = XElement.Parse("<TAKEN>" & TallyVouchers().Substring(sent) & "</TAKEN>").Elements("VOUCHER").ToList()
+        Assert.Equal("SP5001", received.Single().Attribute("REMOTEID").Value)
+        Assert.Equal(2, received.Single().Elements("ALLLEDGERENTRIES.LIST").Count())
 
         screen.ShowData("IPCredit")
         screen.PostBack("btnPosting")
@@ -100,6 +119,21 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
+    Public Sub TallyPostingAndXmlNeedShowDataOfTheChosenType()
+        Dim screen = Browser.SignedIn()
+        screen.PostBack("btnPosting")
+        Assert.Contains(ShowDataFirst, screen.Html)
+        screen.PostBack("btnXML")
+        Assert.Contains(ShowDataFirst, screen.Html)
+
+        screen.ShowData("OPCash")
+        screen.PostBack("ddlXMLFileType", "ddlXMLFileType=OPCredit")
+        screen.PostBack("btnPosting")
+        Assert.Contains(ShowDataFirst, screen.Html)
+        Assert.Equal(Date.Today.AddDays(-5), PostTypeDate("pod_acctransferdt", "OPCredit"))
+    End Sub
+
+    <Fact>
     Public Sub GenerateXmlDownloadsTheVouchers()
         Dim sent = TallyVouchers()
         Dim screen = Browser.SignedIn()
@@ -108,5 +142,11 @@ Public Class ScreenTests
         Assert.Equal("Voucher.xml", screen.Response.Content.Headers.ContentDisposition.FileName)
         Assert.Equal(3, XElement.Parse(screen.Html).Descendants("VOUCHER").Count())
         Assert.Equal(sent, TallyVouchers())
+
+        screen.Open()
+        screen.ShowData("StorePurchase")
+        screen.PostBack("btnXML")
+        Dim purchase = XElement.Parse(screen.Html).Descendants("VOUCHER").Single()
+        Assert.Equal({"PB55", "New Ref"}, purchase.Descendants("BILLALLOCATIONS.LIST").Single().Elements().Take(2).Select(Function(e) e.Value))
     End Sub
 End Class
