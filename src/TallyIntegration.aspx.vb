@@ -22,7 +22,7 @@ Partial Class FAInterface_TallyIntegration
     Private totCredit As Decimal
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim _hospital As New HospitalDto
+        Dim _hospital As HospitalDto
         Dim _HospitalBLL As New HospitalBLL
         Dim _criteria As New Criteria
         ' This runs on every request, postbacks included. Indexing (0) assumes at least one
@@ -50,8 +50,7 @@ Partial Class FAInterface_TallyIntegration
                 DivContentList.Visible = True
 
             Catch ex As Exception
-                Dim genFunc As New GenFunction
-                genFunc.AddToLogFile("Method : " + System.Reflection.MethodInfo.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
+                _genFn.AddToLogFile("Method : " + System.Reflection.MethodInfo.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
             End Try
         End If
     End Sub
@@ -59,7 +58,6 @@ Partial Class FAInterface_TallyIntegration
     Protected Sub btnSearch_ServerClick(ByVal sender As Object, ByVal e As EventArgs) Handles btnSearch.ServerClick
 
         Dim msg As String = ""
-        Dim genFunc As New GenFunction
 
         ' FillRepeater sets totCredit and totDebit in this same request. If it exits early, both
         ' stay 0 and no warning is raised.
@@ -73,7 +71,7 @@ Partial Class FAInterface_TallyIntegration
 
             ' The message goes inside a single-quoted script string, so it must not contain an
             ' apostrophe. This applies to every ShowError call on this page.
-            genFunc.RunScript(Me, "ShowError('Warning','" & msg & "');", True)
+            _genFn.RunScript(Me, "ShowError('Warning','" & msg & "');", True)
 
         End If
     End Sub
@@ -84,7 +82,7 @@ Partial Class FAInterface_TallyIntegration
         Dim datefromd, datetod As DateTime
         Dim Tallytype As String = ddlXMLFileType.SelectedValue
         Dim strstatus As String = ""
-        Dim Tb As New DataTable
+        Dim Tb As DataTable
 
         Dim FromDate As String = txtFrmDate.Value
         Dim ToDate As String = txtToDate.Value
@@ -157,8 +155,7 @@ Partial Class FAInterface_TallyIntegration
                 _genFn.AddToLogFile(strstatus, Nothing, "", "")
             End If
         Catch ex As Exception
-            Dim genFunc As New GenFunction
-            genFunc.AddToLogFile("Method : " + System.Reflection.MethodInfo.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFn.AddToLogFile("Method : " + System.Reflection.MethodInfo.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
             Dim str As String = "Error while doing FA posting. "
             _genFn.RunScript(Me, "ShowError('Warning','" & str & "');", True)
         End Try
@@ -166,12 +163,10 @@ Partial Class FAInterface_TallyIntegration
 
     Protected Sub btnPosting_ServerClick(ByVal sender As Object, ByVal e As EventArgs) Handles btnPosting.ServerClick
 
-        Dim _genFn As New GenFunction
         Dim Ledg As List(Of Cylaza.Mediware.TallySDK.Ledger)
         Dim AllVouchers As New List(Of Cylaza.Mediware.TallySDK.Voucher)
 
-        Dim dtTallyCompany As New DataTable
-        dtTallyCompany = _FAInterfaceBLL.GetTallyCompanies(Session("HoCode"))
+        Dim dtTallyCompany As DataTable = _FAInterfaceBLL.GetTallyCompanies(Session("HoCode"))
 
         Dim _TallyMgr As New Cylaza.Mediware.TallySDK.TallyInterface()
         _TallyMgr.AuthenticationID = System.Configuration.ConfigurationManager.AppSettings("TallyAuthenticationID")
@@ -220,12 +215,6 @@ Partial Class FAInterface_TallyIntegration
         If IsNothing(PatientIDChars) Then
             VocherTypeName = "Receipt"
         End If
-        Dim strStaffJournalNo As String = ""
-        Dim strPatientJournalNo As String = ""
-        Dim strAmount As String = ""
-        Dim strGhapsJournalNo As String = ""
-        Dim strMDJournalNo As String = ""
-        Ledg = New List(Of Cylaza.Mediware.TallySDK.Ledger)()
         ' All ledgers are fetched once, and every line's account is checked against this list.
         Ledg = _TallyMgr.GetAllLedgers()
 
@@ -256,10 +245,6 @@ Partial Class FAInterface_TallyIntegration
             ' expression.
             Dim vNarration = dt.Select("[UNIQUEID]='" & dr("UNIQUEID") & "'", "").FirstOrDefault()("NARRATION")
             Dim Uniqueid = dt.Select("[UNIQUEID]='" & dr("UNIQUEID") & "'", "").FirstOrDefault()("UNIQUEID")
-            Dim VocherName = dt.Select("[UNIQUEID]='" & dr("UNIQUEID") & "'", "").FirstOrDefault()("ACCOUNTNAME")
-
-            Dim REFNO = dt.Select("[UNIQUEID]='" & dr("UNIQUEID") & "'", "").FirstOrDefault()("REFNO")
-
             Dim VOUCHNO = dt.Select("[UNIQUEID]='" & dr("UNIQUEID") & "'", "").FirstOrDefault()("VOUCHNO")
             With vch
 
@@ -408,9 +393,8 @@ Partial Class FAInterface_TallyIntegration
             AllVouchers.Add(vch)
         Next
 
-        Dim res = New Cylaza.Mediware.TallySDK.VoucherResponse()
         ' All vouchers go in one call, so a single response status covers the whole day.
-        res = _TallyMgr.CreateVoucher(AllVouchers)
+        Dim res = _TallyMgr.CreateVoucher(AllVouchers)
 
         If (res.Status = True) Then
 
@@ -453,11 +437,9 @@ Partial Class FAInterface_TallyIntegration
 
     Protected Sub btnXML_ServerClick(ByVal sender As Object, ByVal e As EventArgs) Handles btnXML.ServerClick
 
-        Dim _genFn As New GenFunction
         Dim AllVouchers As New List(Of Cylaza.Mediware.TallySDK.Voucher)
 
-        Dim dtTallyCompany As New DataTable
-        dtTallyCompany = _FAInterfaceBLL.GetTallyCompanies(Session("HoCode"))
+        Dim dtTallyCompany As DataTable = _FAInterfaceBLL.GetTallyCompanies(Session("HoCode"))
 
         Dim _TallyMgr As New Cylaza.Mediware.TallySDK.TallyInterface()
         _TallyMgr.AuthenticationID = System.Configuration.ConfigurationManager.AppSettings("TallyAuthenticationID")
@@ -503,11 +485,6 @@ Partial Class FAInterface_TallyIntegration
         If IsNothing(PatientIDChars) Then
             VocherTypeName = "Receipt"
         End If
-        Dim strStaffJournalNo As String = ""
-        Dim strPatientJournalNo As String = ""
-        Dim strAmount As String = ""
-        Dim strGhapsJournalNo As String = ""
-        Dim strMDJournalNo As String = ""
 
         Dim dt As DataTable = CType(Me.ViewState("_LedgerDetails"), DataTable)
         If dt Is Nothing Then
@@ -528,10 +505,6 @@ Partial Class FAInterface_TallyIntegration
             _genFn.ConvertToDate(VdateStr, strVdate, "dd/MM/yyyy")
             Dim vNarration = dt.Select("[UNIQUEID]='" & dr("UNIQUEID") & "'", "").FirstOrDefault()("NARRATION")
             Dim Uniqueid = dt.Select("[UNIQUEID]='" & dr("UNIQUEID") & "'", "").FirstOrDefault()("UNIQUEID")
-            Dim VocherName = dt.Select("[UNIQUEID]='" & dr("UNIQUEID") & "'", "").FirstOrDefault()("ACCOUNTNAME")
-
-            Dim REFNO = dt.Select("[UNIQUEID]='" & dr("UNIQUEID") & "'", "").FirstOrDefault()("REFNO")
-
             Dim VOUCHNO = dt.Select("[UNIQUEID]='" & dr("UNIQUEID") & "'", "").FirstOrDefault()("VOUCHNO")
             With vch
 
@@ -651,8 +624,7 @@ Partial Class FAInterface_TallyIntegration
             AllVouchers.Add(vch)
         Next
 
-        Dim res = New Cylaza.Mediware.TallySDK.VoucherResponse()
-        res = _TallyMgr.CreateVoucher(AllVouchers)
+        Dim res = _TallyMgr.CreateVoucher(AllVouchers)
 
         If _TallyMgr.GenerateXMlonly = True Then
             ' DownloadXml ends the response, so nothing after this line runs.
@@ -663,8 +635,7 @@ Partial Class FAInterface_TallyIntegration
     Private Sub FillTallyCompanies()
 
         Try
-            Dim dt As New DataTable
-            dt = _FAInterfaceBLL.GetTallyCompanies(Session("HoCode"))
+            Dim dt As DataTable = _FAInterfaceBLL.GetTallyCompanies(Session("HoCode"))
 
             If dt.Rows.Count > 0 Then
                 ' CopyToDataTable throws on an empty row set, hence the row check. Connection
@@ -680,21 +651,17 @@ Partial Class FAInterface_TallyIntegration
             End With
 
         Catch ex As Exception
-            Dim genFunc As New GenFunction
-            genFunc.AddToLogFile("Method : " + System.Reflection.MethodInfo.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFn.AddToLogFile("Method : " + System.Reflection.MethodInfo.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
 
     End Sub
 
     Private Sub FillTallyType()
 
-        Dim genFunc As New GenFunction
-
         Try
 
             txtFrmDate.Disabled = False
-            Dim dt As New DataTable
-            dt = _FAInterfaceBLL.GetTallyPostType(Session("HoCode"), "")
+            Dim dt As DataTable = _FAInterfaceBLL.GetTallyPostType(Session("HoCode"), "")
 
             If dt.Rows.Count > 0 Then
                 ' The row check guards CopyToDataTable, which throws when no rows match.
@@ -712,7 +679,7 @@ Partial Class FAInterface_TallyIntegration
             End If
 
         Catch ex As Exception
-            genFunc.AddToLogFile("Method : " + System.Reflection.MethodInfo.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFn.AddToLogFile("Method : " + System.Reflection.MethodInfo.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
 
     End Sub
@@ -721,7 +688,7 @@ Partial Class FAInterface_TallyIntegration
 
         Try
 
-            Dim dt As New DataTable
+            Dim dt As DataTable
             Dim strstatus As String = ""
 
             Dim Tallytype As String = ddlXMLFileType.SelectedValue
@@ -779,7 +746,6 @@ Partial Class FAInterface_TallyIntegration
                 End While
 
                 If strstatus = "True" Then
-                    dt.Clear()
                     ' This query uses datefromd because datefrom has already been moved past the
                     ' end date.
                     dt = _FAInterfaceBLL.GetTallyInterfaceDetails(datefromd, datetod, Tallytype, Session("HoCode"))
@@ -787,8 +753,7 @@ Partial Class FAInterface_TallyIntegration
                     Me.RptVoucerDetailsNew.DataSource = dt
                     Me.RptVoucerDetailsNew.DataBind()
 
-                    Dim TBL = New DataTable()
-                    TBL = _FAInterfaceBLL.GetTallyInterfaceTotalAmt("Debit", datefromd, datetod, Tallytype, Session("HoCode"))
+                    Dim TBL = _FAInterfaceBLL.GetTallyInterfaceTotalAmt("Debit", datefromd, datetod, Tallytype, Session("HoCode"))
 
                     If (TBL.Rows.Count > 0) Then
                         ' Both totals stay zero when no total row comes back, so Search then shows
@@ -796,8 +761,7 @@ Partial Class FAInterface_TallyIntegration
                         totDebit = If(Not IsDBNull(TBL.Rows(0)("TotalAmount")), TBL.Rows(0)("TotalAmount"), 0)
                     End If
 
-                    Dim TBL1 = New DataTable()
-                    TBL1 = _FAInterfaceBLL.GetTallyInterfaceTotalAmt("Credit", datefromd, datetod, Tallytype, Session("HoCode"))
+                    Dim TBL1 = _FAInterfaceBLL.GetTallyInterfaceTotalAmt("Credit", datefromd, datetod, Tallytype, Session("HoCode"))
                     If (TBL1.Rows.Count > 0) Then
                         totCredit = If(Not IsDBNull(TBL1.Rows(0)("TotalAmount")), TBL1.Rows(0)("TotalAmount"), 0)
                     End If
@@ -822,8 +786,6 @@ Partial Class FAInterface_TallyIntegration
 
     Sub FillFromdateTodate()
 
-        Dim strstatus As String = ""
-        Dim _genFn As New GenFunction
         Dim FromDate As DateTime
 
         Try
@@ -832,9 +794,7 @@ Partial Class FAInterface_TallyIntegration
             Dim _Tallytype As String = ddlXMLFileType.SelectedValue
             txtFrmDate.Disabled = False
             txttallyFrmdate.Disabled = False
-            Dim dtTallyTypeid As New DataTable
-
-            dtTallyTypeid = _FAInterfaceBLL.GetTallyPostType(Session("HoCode"), _Tallytype)
+            Dim dtTallyTypeid As DataTable = _FAInterfaceBLL.GetTallyPostType(Session("HoCode"), _Tallytype)
 
             If dtTallyTypeid.Rows.Count > 0 Then
 
@@ -902,8 +862,7 @@ Partial Class FAInterface_TallyIntegration
 
     Sub CheckTallyConnection()
 
-        Dim _genFn As New GenFunction
-        Dim dtTallyCompany As New DataTable
+        Dim dtTallyCompany As DataTable
         Dim msg As String = ""
 
         Try
@@ -926,9 +885,8 @@ Partial Class FAInterface_TallyIntegration
                 _TallyMgr.CompanyName = dtTallyCompany.Rows(0)("TCC_COMPANYNAME").ToString().Trim()
             End If
 
-            Dim CompanyList As New List(Of String)()
             ' The company list is fetched before Connect is called.
-            CompanyList = _TallyMgr.GetAllCompanies
+            Dim CompanyList As List(Of String) = _TallyMgr.GetAllCompanies
             If _TallyMgr.Connect() = False Then
                 msg = "Tally is not connected.Please Open Tally."
                 _genFn.RunScript(Me, "ShowError('Warning','" & msg & "');", True)
