@@ -238,8 +238,8 @@ Partial Class FAInterface_TallyIntegration
             Dim Credit As Decimal = 0
             Dim Debit As Decimal = 0
             Dim VdateStr As String = _genFn.GetDateString(dr("BILDATE"), "dd/MM/yyyy")
-            Dim strVdate As Date
-            _genFn.ConvertToDate(VdateStr, strVdate, "dd/MM/yyyy")
+            Dim Vdate As Date
+            _genFn.ConvertToDate(VdateStr, Vdate, "dd/MM/yyyy")
             ' The voucher header values come from the first line with this UNIQUEID. The filter
             ' wraps the value in single quotes, so a UNIQUEID containing a quote breaks the
             ' expression.
@@ -249,7 +249,7 @@ Partial Class FAInterface_TallyIntegration
             With vch
 
                 .RemoteId = If(Not IsDBNull(Uniqueid), Uniqueid, "")
-                .VoucherDate = strVdate
+                .VoucherDate = Vdate
                 ' Journal is used when TYP matches none of the names below. The comparison is
                 ' exact text.
                 .VoucherType = Cylaza.Mediware.TallySDK.VoucherTypes.Journal
@@ -401,9 +401,9 @@ Partial Class FAInterface_TallyIntegration
             ' The posting date is advanced only after the package accepts all vouchers. If this
             ' update fails, the vouchers are already in the package and the date boxes are not
             ' refreshed.
-            Dim obj = _FAInterfaceBLL.UpdatePostDate(ddlXMLFileType.SelectedValue, Datefrom, Session("HoCode"))
+            Dim isUpdated = _FAInterfaceBLL.UpdatePostDate(ddlXMLFileType.SelectedValue, Datefrom, Session("HoCode"))
 
-            If obj = True Then
+            If isUpdated = True Then
                 FillFromdateTodate()
                 Me.RptVoucerDetailsNew.DataSource = Nothing
                 Me.ViewState("_LedgerDetails") = Nothing
@@ -501,15 +501,15 @@ Partial Class FAInterface_TallyIntegration
             Dim Credit As Decimal = 0
             Dim Debit As Decimal = 0
             Dim VdateStr As String = _genFn.GetDateString(dr("BILDATE"), "dd/MM/yyyy")
-            Dim strVdate As Date
-            _genFn.ConvertToDate(VdateStr, strVdate, "dd/MM/yyyy")
+            Dim Vdate As Date
+            _genFn.ConvertToDate(VdateStr, Vdate, "dd/MM/yyyy")
             Dim vNarration = dt.Select("[UNIQUEID]='" & dr("UNIQUEID") & "'", "").FirstOrDefault()("NARRATION")
             Dim Uniqueid = dt.Select("[UNIQUEID]='" & dr("UNIQUEID") & "'", "").FirstOrDefault()("UNIQUEID")
             Dim VOUCHNO = dt.Select("[UNIQUEID]='" & dr("UNIQUEID") & "'", "").FirstOrDefault()("VOUCHNO")
             With vch
 
                 .RemoteId = If(Not IsDBNull(Uniqueid), Uniqueid, "")
-                .VoucherDate = strVdate
+                .VoucherDate = Vdate
                 .VoucherType = Cylaza.Mediware.TallySDK.VoucherTypes.Journal
                 If dr("TYP") = "Journal" Then
                     .VoucherType = Cylaza.Mediware.TallySDK.VoucherTypes.Journal
@@ -753,17 +753,17 @@ Partial Class FAInterface_TallyIntegration
                     Me.RptVoucerDetailsNew.DataSource = dt
                     Me.RptVoucerDetailsNew.DataBind()
 
-                    Dim TBL = _FAInterfaceBLL.GetTallyInterfaceTotalAmt("Debit", datefromd, datetod, Tallytype, Session("HoCode"))
+                    Dim TblDebit = _FAInterfaceBLL.GetTallyInterfaceTotalAmt("Debit", datefromd, datetod, Tallytype, Session("HoCode"))
 
-                    If (TBL.Rows.Count > 0) Then
+                    If (TblDebit.Rows.Count > 0) Then
                         ' Both totals stay zero when no total row comes back, so Search then shows
                         ' 0 and gives no mismatch warning.
-                        totDebit = If(Not IsDBNull(TBL.Rows(0)("TotalAmount")), TBL.Rows(0)("TotalAmount"), 0)
+                        totDebit = If(Not IsDBNull(TblDebit.Rows(0)("TotalAmount")), TblDebit.Rows(0)("TotalAmount"), 0)
                     End If
 
-                    Dim TBL1 = _FAInterfaceBLL.GetTallyInterfaceTotalAmt("Credit", datefromd, datetod, Tallytype, Session("HoCode"))
-                    If (TBL1.Rows.Count > 0) Then
-                        totCredit = If(Not IsDBNull(TBL1.Rows(0)("TotalAmount")), TBL1.Rows(0)("TotalAmount"), 0)
+                    Dim TblCredit = _FAInterfaceBLL.GetTallyInterfaceTotalAmt("Credit", datefromd, datetod, Tallytype, Session("HoCode"))
+                    If (TblCredit.Rows.Count > 0) Then
+                        totCredit = If(Not IsDBNull(TblCredit.Rows(0)("TotalAmount")), TblCredit.Rows(0)("TotalAmount"), 0)
                     End If
 
                     ' Stored in ViewState so that a later Posting or XML postback can rebuild the
@@ -827,10 +827,8 @@ Partial Class FAInterface_TallyIntegration
                 Else
                     ' With no posting date recorded, the range defaults to the first of the
                     ' month of two days ago through two days ago.
-                    Dim date1 As New DateTime(Now.AddDays(-2).Year, Now.AddDays(-2).Month, 1)
-                    Dim str As String
-                    str = date1.ToString("dd/MM/yyyy")
-                    txtFrmDate.Value = (str)
+                    Dim monthStart As New DateTime(Now.AddDays(-2).Year, Now.AddDays(-2).Month, 1)
+                    txtFrmDate.Value = monthStart.ToString("dd/MM/yyyy")
                     txtToDate.Value = (Date.Now.AddDays(-2)).ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
                 End If
 
@@ -847,11 +845,9 @@ Partial Class FAInterface_TallyIntegration
                     ' Search then reports that the two must be the same.
                     txttallyTodate.Value = FromDate.AddDays(1).ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
                 Else
-                    Dim date1 As New DateTime(Now.Year, Now.Month, 1)
-                    Dim str As String
-                    str = date1.ToString("dd/MM/yyyy")
-                    txttallyFrmdate.Value = (str)
-                    txttallyTodate.Value = (str)
+                    Dim monthStart As New DateTime(Now.Year, Now.Month, 1)
+                    txttallyFrmdate.Value = monthStart.ToString("dd/MM/yyyy")
+                    txttallyTodate.Value = monthStart.ToString("dd/MM/yyyy")
                 End If
             End If
 
