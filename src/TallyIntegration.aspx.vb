@@ -28,7 +28,7 @@ Partial Class FAInterface_TallyIntegration
         ' This runs on every request, postbacks included. Indexing (0) assumes at least one
         ' hospital row.
         _hospital = _HospitalBLL.Retrieve(_criteria)(0)
-        decimalCount = Convert.ToDecimal(_hospital.HospitalDecimal)
+        decimalCount = _hospital.HospitalDecimal
         lblErrortext.Visible = False
         txtError.Visible = False
         _genFn.CheckSession()
@@ -308,19 +308,19 @@ Partial Class FAInterface_TallyIntegration
                 If Debit > 0 Then
                     With vitm
                         .AmountType = Cylaza.Mediware.TallySDK.AmountType.Debit
-                        .Amount = Convert.ToDouble(Debit)
-                        .LedgerName = CType(datarow("ACCOUNTNAME"), String)
-                        .Narration = If(Not IsDBNull(datarow("NARRATION")), CType(datarow("NARRATION"), String), "")
+                        .Amount = Debit
+                        .LedgerName = datarow("ACCOUNTNAME")
+                        .Narration = If(Not IsDBNull(datarow("NARRATION")), datarow("NARRATION"), "")
                         If Not IsDBNull(datarow("INSTRUMENTNO")) Then
                             ' A bank allocation is added only for lines with an instrument number,
                             ' and it carries the full line amount.
                             .BankAllocationList.Add(New Cylaza.Mediware.TallySDK.VoucherBankAllocation() With {
-                                                    .BankAllocationName = DateTime.Now.ToString("ddMMyyyyhhmmss") & CType(Rnd(1500), String),
+                                                    .BankAllocationName = DateTime.Now.ToString("ddMMyyyyhhmmss") & Rnd(1500),
                                                     .BankName = If(Not IsDBNull(datarow("BNAME")), datarow("BNAME"), ""),
                                                     .TransactionType = If(Not IsDBNull(datarow("TIC_INSTRUMENTTYPE")), datarow("TIC_INSTRUMENTTYPE"), ""),
                                                     .InstrumentNo = If(Not IsDBNull(datarow("INSTRUMENTNO")), datarow("INSTRUMENTNO"), ""),
                                                     .InstrumentDate = If(Not IsDBNull(datarow("INSTRUMENTDATE")), datarow("INSTRUMENTDATE"), Nothing),
-                                                    .Amount = Convert.ToDouble(Debit)
+                                                    .Amount = Debit
                                                     })
                         End If
 
@@ -333,14 +333,14 @@ Partial Class FAInterface_TallyIntegration
                                 .BillReferenceList.Add(New Cylaza.Mediware.TallySDK.VoucherBillReference() With {
                                         .ReferenceType = Cylaza.Mediware.TallySDK.BillReferenceType.NewReference,
                                         .BillReference = If(IsDBNull(datarow("REFNO")), datarow("UNIQUEID"), datarow("REFNO")),
-                                        .Amount = Convert.ToDouble(Debit)
+                                        .Amount = Debit
                                     })
 
                             ElseIf (datarow("TIC_TRANSTYPE") = "BILLREF" Or datarow("TIC_TRANSTYPE") = "OPREFREC" Or datarow("TIC_TRANSTYPE") = "PURSREF") Then
                                 .BillReferenceList.Add(New Cylaza.Mediware.TallySDK.VoucherBillReference() With {
                                         .ReferenceType = Cylaza.Mediware.TallySDK.BillReferenceType.AgainstReference,
                                         .BillReference = If(IsDBNull(datarow("REFNO")), datarow("UNIQUEID"), datarow("REFNO")),
-                                        .Amount = Convert.ToDouble(Debit)
+                                        .Amount = Debit
                                     })
                             End If
 
@@ -352,18 +352,18 @@ Partial Class FAInterface_TallyIntegration
                 If Credit > 0 Then
                     With vitm
                         .AmountType = Cylaza.Mediware.TallySDK.AmountType.Credit
-                        .Amount = Convert.ToDouble(Credit)
-                        .LedgerName = CType(datarow("ACCOUNTNAME"), String)
-                        .Narration = If(Not IsDBNull(datarow("NARRATION")), CType(datarow("NARRATION"), String), "")
+                        .Amount = Credit
+                        .LedgerName = datarow("ACCOUNTNAME")
+                        .Narration = If(Not IsDBNull(datarow("NARRATION")), datarow("NARRATION"), "")
 
                         If Not IsDBNull(datarow("INSTRUMENTNO")) Then
                             .BankAllocationList.Add(New Cylaza.Mediware.TallySDK.VoucherBankAllocation() With {
-                                                    .BankAllocationName = DateTime.Now.ToString("ddMMyyyyhhmmss") & CType(Rnd(1500), String),
+                                                    .BankAllocationName = DateTime.Now.ToString("ddMMyyyyhhmmss") & Rnd(1500),
                                                     .BankName = If(Not IsDBNull(datarow("BNAME")), datarow("BNAME"), ""),
                                                     .TransactionType = If(Not IsDBNull(datarow("TIC_INSTRUMENTTYPE")), datarow("TIC_INSTRUMENTTYPE"), ""),
                                                     .InstrumentNo = If(Not IsDBNull(datarow("INSTRUMENTNO")), datarow("INSTRUMENTNO"), ""),
                                                     .InstrumentDate = If(Not IsDBNull(datarow("INSTRUMENTDATE")), datarow("INSTRUMENTDATE"), Nothing),
-                                                    .Amount = Convert.ToDouble(Credit)
+                                                    .Amount = Credit
                                                     })
                         End If
 
@@ -373,13 +373,13 @@ Partial Class FAInterface_TallyIntegration
                                 .BillReferenceList.Add(New Cylaza.Mediware.TallySDK.VoucherBillReference() With {
                                         .ReferenceType = Cylaza.Mediware.TallySDK.BillReferenceType.NewReference,
                                         .BillReference = If(IsDBNull(datarow("REFNO")), datarow("UNIQUEID"), datarow("REFNO")),
-                                        .Amount = Convert.ToDouble(Credit)
+                                        .Amount = Credit
                                     })
                             ElseIf (datarow("TIC_TRANSTYPE") = "BILLREF" Or datarow("TIC_TRANSTYPE") = "OPREFREC" Or datarow("TIC_TRANSTYPE") = "PURSREF") Then
                                 .BillReferenceList.Add(New Cylaza.Mediware.TallySDK.VoucherBillReference() With {
                                             .ReferenceType = Cylaza.Mediware.TallySDK.BillReferenceType.AgainstReference,
                                             .BillReference = If(IsDBNull(datarow("REFNO")), datarow("UNIQUEID"), datarow("REFNO")),
-                                            .Amount = Convert.ToDouble(Credit)
+                                            .Amount = Credit
                                         })
                             End If
                         End If
@@ -547,17 +547,17 @@ Partial Class FAInterface_TallyIntegration
                 If Debit > 0 Then
                     With vitm
                         .AmountType = Cylaza.Mediware.TallySDK.AmountType.Debit
-                        .Amount = Convert.ToDouble(Debit)
-                        .LedgerName = CType(datarow("ACCOUNTNAME"), String)
-                        .Narration = If(Not IsDBNull(datarow("NARRATION")), CType(datarow("NARRATION"), String), "")
+                        .Amount = Debit
+                        .LedgerName = datarow("ACCOUNTNAME")
+                        .Narration = If(Not IsDBNull(datarow("NARRATION")), datarow("NARRATION"), "")
                         If Not IsDBNull(datarow("INSTRUMENTNO")) Then
                             .BankAllocationList.Add(New Cylaza.Mediware.TallySDK.VoucherBankAllocation() With {
-                                                    .BankAllocationName = DateTime.Now.ToString("ddMMyyyyhhmmss") & CType(Rnd(1500), String),
+                                                    .BankAllocationName = DateTime.Now.ToString("ddMMyyyyhhmmss") & Rnd(1500),
                                                     .BankName = If(Not IsDBNull(datarow("BNAME")), datarow("BNAME"), ""),
                                                     .TransactionType = If(Not IsDBNull(datarow("TIC_INSTRUMENTTYPE")), datarow("TIC_INSTRUMENTTYPE"), ""),
                                                     .InstrumentNo = If(Not IsDBNull(datarow("INSTRUMENTNO")), datarow("INSTRUMENTNO"), ""),
                                                     .InstrumentDate = If(Not IsDBNull(datarow("INSTRUMENTDATE")), datarow("INSTRUMENTDATE"), Nothing),
-                                                    .Amount = Convert.ToDouble(Debit)
+                                                    .Amount = Debit
                                                     })
                         End If
                         If Not IsDBNull(datarow("REFNO")) Then
@@ -565,14 +565,14 @@ Partial Class FAInterface_TallyIntegration
                                 .BillReferenceList.Add(New Cylaza.Mediware.TallySDK.VoucherBillReference() With {
                                             .ReferenceType = Cylaza.Mediware.TallySDK.BillReferenceType.NewReference,
                                             .BillReference = If(IsDBNull(datarow("REFNO")), datarow("UNIQUEID"), datarow("REFNO")),
-                                            .Amount = Convert.ToDouble(Debit)
+                                            .Amount = Debit
                                         })
 
                             ElseIf (datarow("TIC_TRANSTYPE") = "BILLREF" Or datarow("TIC_TRANSTYPE") = "OPREFREC" Or datarow("TIC_TRANSTYPE") = "PURSREF") Then
                                 .BillReferenceList.Add(New Cylaza.Mediware.TallySDK.VoucherBillReference() With {
                                             .ReferenceType = Cylaza.Mediware.TallySDK.BillReferenceType.AgainstReference,
                                             .BillReference = If(IsDBNull(datarow("REFNO")), datarow("UNIQUEID"), datarow("REFNO")),
-                                            .Amount = Convert.ToDouble(Debit)
+                                            .Amount = Debit
                                         })
                             End If
                         End If
@@ -582,18 +582,18 @@ Partial Class FAInterface_TallyIntegration
                 If Credit > 0 Then
                     With vitm
                         .AmountType = Cylaza.Mediware.TallySDK.AmountType.Credit
-                        .Amount = Convert.ToDouble(Credit)
-                        .LedgerName = CType(datarow("ACCOUNTNAME"), String)
-                        .Narration = If(Not IsDBNull(datarow("NARRATION")), CType(datarow("NARRATION"), String), "")
+                        .Amount = Credit
+                        .LedgerName = datarow("ACCOUNTNAME")
+                        .Narration = If(Not IsDBNull(datarow("NARRATION")), datarow("NARRATION"), "")
 
                         If Not IsDBNull(datarow("INSTRUMENTNO")) Then
                             .BankAllocationList.Add(New Cylaza.Mediware.TallySDK.VoucherBankAllocation() With {
-                                                    .BankAllocationName = DateTime.Now.ToString("ddMMyyyyhhmmss") & CType(Rnd(1500), String),
+                                                    .BankAllocationName = DateTime.Now.ToString("ddMMyyyyhhmmss") & Rnd(1500),
                                                     .BankName = If(Not IsDBNull(datarow("BNAME")), datarow("BNAME"), ""),
                                                     .TransactionType = If(Not IsDBNull(datarow("TIC_INSTRUMENTTYPE")), datarow("TIC_INSTRUMENTTYPE"), ""),
                                                     .InstrumentNo = If(Not IsDBNull(datarow("INSTRUMENTNO")), datarow("INSTRUMENTNO"), ""),
                                                     .InstrumentDate = If(Not IsDBNull(datarow("INSTRUMENTDATE")), datarow("INSTRUMENTDATE"), Nothing),
-                                                    .Amount = Convert.ToDouble(Credit)
+                                                    .Amount = Credit
                                                     })
                         End If
 
@@ -603,14 +603,14 @@ Partial Class FAInterface_TallyIntegration
                                 .BillReferenceList.Add(New Cylaza.Mediware.TallySDK.VoucherBillReference() With {
                                         .ReferenceType = Cylaza.Mediware.TallySDK.BillReferenceType.NewReference,
                                         .BillReference = If(IsDBNull(datarow("REFNO")), datarow("UNIQUEID"), datarow("REFNO")),
-                                        .Amount = Convert.ToDouble(Credit)
+                                        .Amount = Credit
                                     })
 
                             ElseIf (datarow("TIC_TRANSTYPE") = "BILLREF" Or datarow("TIC_TRANSTYPE") = "OPREFREC" Or datarow("TIC_TRANSTYPE") = "PURSREF") Then
                                 .BillReferenceList.Add(New Cylaza.Mediware.TallySDK.VoucherBillReference() With {
                                         .ReferenceType = Cylaza.Mediware.TallySDK.BillReferenceType.AgainstReference,
                                         .BillReference = If(IsDBNull(datarow("REFNO")), datarow("UNIQUEID"), datarow("REFNO")),
-                                        .Amount = Convert.ToDouble(Credit)
+                                        .Amount = Credit
                                     })
                             End If
                         End If
